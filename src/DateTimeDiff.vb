@@ -14,6 +14,7 @@ Public Class DateTimeDiff
             Dim dblSec As New TimeSpan(parSDateTime.Ticks)
             Dim dblEc As New TimeSpan(parEDateTime.Ticks)
             Dim result As TimeSpan = dblEc.Subtract(dblSec).Duration()
+            retValue = Math.Abs(DateDiff(DateInterval.Month, parSDateTime, parEDateTime))
         Catch ex As Exception
 
         End Try

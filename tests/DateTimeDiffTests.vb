@@ -17,6 +17,13 @@ Public Class DateTimeDiffTests
     End Sub
 
     <Fact>
+    Public Sub MonthsBetweenTwoDates()
+        Assert.Equal(3, DateTimeDiff.GetTotalMonth(#1/15/2012#, #4/15/2012#))
+        Assert.Equal(15, DateTimeDiff.GetTotalMonth(#4/10/2013#, #1/15/2012#))
+        Assert.Equal(0, DateTimeDiff.GetTotalMonth(#3/1/2012#, #3/31/2012#))
+    End Sub
+
+    <Fact>
     Public Sub WorkingDayUnitConversion()
         Assert.Equal(12, DateTimeDiff.GetDaysToHours(1.5))
         Assert.Equal(720, DateTimeDiff.GetDaysToMinutes(1.5))
