@@ -183,14 +183,14 @@ Public Class DateTool
         Dim mWTime As String
         If Not (parDate = Nothing) Then
             ' mDate is only used to reject input that is empty after the replacements. The
-            ' original parDate is what gets converted.
+            ' date part of parDate, before the first space, is what gets converted.
             mDate = Replace(parDate, ".", "/").Replace("-", "/").Replace("年", "/").Replace("月", "/").Replace("日", "/")
             If mDate = "" Then
                 Return ""
             End If
             Try
                 '將民國日期轉成西元
-                mWDate = CDateToWDate(parDate, parSplitSymbol)
+                mWDate = CDateToWDate(parDate.Split(" ")(0), parSplitSymbol)
                 '轉換時間格式
                 mWTime = GetFormatTime(parDate, parTimeFormat, parTimeSplitSymbol)
                 mReturnStr = mWDate & " " & mWTime

@@ -44,6 +44,14 @@ Public Class DateToolTests
     End Sub
 
     <Fact>
+    Public Sub CDateTimeToWDateTimeTakesTheDateBeforeTheTime()
+        Assert.Equal("2012/01/02 13:45:10", DateTool.CDateTimeToWDateTime("101/01/02 13:45:10"))
+        Assert.Equal("2024-07-08 08:05:09", DateTool.CDateTimeToWDateTime("113-07-08 08:05:09", EnumDate.DateSplitSymbol.Dash))
+        Assert.Equal("2012/01/02 00:00:00", DateTool.CDateTimeToWDateTime("101/01/02"))
+        Assert.Equal("", DateTool.CDateTimeToWDateTime(""))
+    End Sub
+
+    <Fact>
     Public Sub TimeFormats()
         Assert.Equal("13:45:10", DateTool.GetTimeTwentyFourFormat("13:45:10"))
         Assert.Equal("01:45:10", DateTool.GetTimeTwelveFormat("13:45:10"))
