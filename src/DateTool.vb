@@ -211,7 +211,7 @@ Public Class DateTool
 
     Public Shared Function GetTimeTwentyFourFormat(ByVal parDateTime As String, Optional ByVal parSplitSymbol As EnumDate.TimeSplitSymbol = EnumDate.TimeSplitSymbol.Default) As String
         Dim RtnStr As String = ""
-        parDateTime = parDateTime.Replace("點", ":").Replace("分", ":").Replace("秒", ":")
+        parDateTime = parDateTime.Replace("點", ":").Replace("分", ":").Replace("秒", "")
         ' This replacement covers the whole string, including any date part. There is no Try
         ' here: unparseable input makes CDate throw, and a null string throws on Replace.
         parDateTime = parDateTime.Replace(".", ":")
@@ -236,7 +236,7 @@ Public Class DateTool
 
     Public Shared Function GetTimeTwelveFormat(ByVal parDateTime As String, Optional ByVal parSplitSymbol As EnumDate.TimeSplitSymbol = EnumDate.TimeSplitSymbol.Default) As String
         Dim RtnStr As String = ""
-        parDateTime = parDateTime.Replace("點", ":").Replace("分", ":").Replace("秒", ":")
+        parDateTime = parDateTime.Replace("點", ":").Replace("分", ":").Replace("秒", "")
         parDateTime = parDateTime.Replace(".", ":")
         Select Case parSplitSymbol
             Case EnumDate.TimeSplitSymbol.ChartExWord

@@ -52,6 +52,13 @@ Public Class DateToolTests
     End Sub
 
     <Fact>
+    Public Sub ChineseTimeWordsAreRead()
+        Assert.Equal("13-45-10", DateTool.GetTimeTwentyFourFormat("13點45分10秒", EnumDate.TimeSplitSymbol.Dash))
+        Assert.Equal("11.05.09", DateTool.GetTimeTwelveFormat("23點05分09秒", EnumDate.TimeSplitSymbol.Dot))
+        Assert.Equal("2012/01/02 13:45:10", DateTool.CDateTimeToWDateTime("101年01月02日 13點45分10秒"))
+    End Sub
+
+    <Fact>
     Public Sub TimeFormats()
         Assert.Equal("13:45:10", DateTool.GetTimeTwentyFourFormat("13:45:10"))
         Assert.Equal("01:45:10", DateTool.GetTimeTwelveFormat("13:45:10"))
