@@ -11,9 +11,6 @@ Public Class DateTimeDiff
         Dim retValue As Integer = 0
         Try
 
-            Dim dblSec As New TimeSpan(parSDateTime.Ticks)
-            Dim dblEc As New TimeSpan(parEDateTime.Ticks)
-            Dim result As TimeSpan = dblEc.Subtract(dblSec).Duration()
             retValue = Math.Abs(DateDiff(DateInterval.Month, parSDateTime, parEDateTime))
         Catch ex As Exception
 
