@@ -97,11 +97,11 @@ Public Class DateTimeDiff
     ''' </summary>
     ''' <returns>System.TimeSpan</returns>
     Public Shared Function GetBaseDateTimeDiff(ByVal parSDateTime As Date, ByVal parEDateTime As Date) As TimeSpan
-        Dim dblSDate As New TimeSpan(parSDateTime.Ticks)
-        Dim dblEDate As New TimeSpan(parEDateTime.Ticks)
+        Dim tsSDate As New TimeSpan(parSDateTime.Ticks)
+        Dim tsEDate As New TimeSpan(parEDateTime.Ticks)
         ' Duration() drops the sign, so swapping start and end gives the same non-negative span.
         ' Comparing raw Ticks ignores DateTimeKind.
-        Dim dateDiff As TimeSpan = dblEDate.Subtract(dblSDate).Duration()
+        Dim dateDiff As TimeSpan = tsEDate.Subtract(tsSDate).Duration()
         Return dateDiff
 
     End Function
