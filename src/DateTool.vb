@@ -32,7 +32,7 @@ Public Class DateTool
     ''' Resolves Default from the AppSettings key "TimeFormatType": 12 or 24 selects the clock.
     ''' Any other value returns Default, which the callers treat as 24-hour.
     ''' </summary>
-    Private Shared Function ChkTimeFormatType(ByVal parTimeFormatType As EnumDate.TimeFormatType) As EnumDate.DateFormatType
+    Private Shared Function ChkTimeFormatType(ByVal parTimeFormatType As EnumDate.TimeFormatType) As EnumDate.TimeFormatType
         Dim cfgTimeType As Integer
         If parTimeFormatType = EnumDate.TimeFormatType.Default Then
             cfgTimeType = Val(ConfigurationManager.AppSettings("TimeFormatType") & "")
@@ -257,8 +257,8 @@ Public Class DateTool
     End Function
 
     Public Shared Function GetFormatTime(ByVal parDateTime As String) As String
-        Dim timeFromat As EnumDate.TimeFormatType = ChkTimeFormatType(EnumDate.TimeFormatType.Default)
-        Select Case timeFromat
+        Dim timeFormat As EnumDate.TimeFormatType = ChkTimeFormatType(EnumDate.TimeFormatType.Default)
+        Select Case timeFormat
             Case EnumDate.TimeFormatType.TimeTwelveFormat
                 Return GetTimeTwelveFormat(parDateTime)
             Case Else
